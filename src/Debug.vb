@@ -235,3 +235,15 @@ Public NotInheritable Class FileLogHelper
         File.AppendAllText(FilePath, message & Environment.NewLine, System.Text.Encoding.UTF8)
     End Sub
 End Class
+
+''' <summary>
+''' Severity of a log line. Info is written without a prefix; Debug lines need LogDebug.
+''' </summary>
+Public Enum LogGravity
+    Info
+    Success
+    Warning
+    Failure
+    Exception
+    Debug
+End Enum

@@ -77,3 +77,17 @@ Public NotInheritable Class SyvozaMessage
 #End Region
 
 End Class
+
+''' <summary>
+''' Button sets of frmMessageBox. NoYes and NoYesCancel show the same buttons as YesNo and
+''' YesNoCancel with No as the Enter default.
+''' </summary>
+Public Enum SyvozaMessageBoxButtons
+    OK
+    OKCancel
+    YesNo
+    NoYes
+    YesNoCancel
+    NoYesCancel
+    AbortRetryIgnore
+End Enum

@@ -50,6 +50,9 @@ Partial Class ucFileSelector
         'TableLayoutPanel
         '
         resources.ApplyResources(Me.TableLayoutPanel, "TableLayoutPanel")
+        Me.TableLayoutPanel.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.AutoSize))
+        Me.TableLayoutPanel.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel.Controls.Add(Me.lblDesc, 0, 0)
         Me.TableLayoutPanel.Controls.Add(Me.tbFileName, 1, 0)
         Me.TableLayoutPanel.Controls.Add(Me.btFindFile, 2, 0)
