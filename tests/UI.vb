@@ -31,11 +31,26 @@ Module UI
         [When](Function(f) TypeOf f Is T, Sub(f) action(DirectCast(f, T)))
     End Sub
 
-    ''' <summary>Types keys into the focused control, as SendKeys writes them.</summary>
-    Sub Keys(f As Form, c As Control, text As String)
-        f.Activate()
-        c.Focus()
-        SendKeys.SendWait(text)
-        Application.DoEvents()
+    ''' <summary>Presses keys (xdotool names, such as Return or F4) on the display, as a user would.</summary>
+    Sub Press(keys As String)
+        Using p As Process = Process.Start("xdotool", "key --delay 30 " & keys)
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>Types text into the control that has the focus.</summary>
+    Sub Type(text As String)
+        Using p As Process = Process.Start("xdotool", "type --delay 30 " & ChrW(34) & text & ChrW(34))
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>Lets the forms handle what is waiting for them, for a while.</summary>
+    Sub Pump(Optional milliseconds As Integer = 300)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
     End Sub
 End Module
