@@ -31,6 +31,8 @@ Public Class frmChkList
     Public Overloads Function ShowDialog(titre As String, source As List(Of ListItem)) As DialogResult
         Text = titre
         lstItems.DataSource = source
+        ' Binding selects the first item; without a selection, one click ticks any item.
+        lstItems.ClearSelected()
         btOK.Enabled = False
         Return MyBase.ShowDialog
     End Function

@@ -38,6 +38,21 @@ Module UI
         End Using
     End Sub
 
+    ''' <summary>Clicks (twice for a double-click) at a point of a control, with the mouse of the display.</summary>
+    Sub Click(c As Control, p As Drawing.Point, Optional times As Integer = 1)
+        Dim s As Drawing.Point = c.PointToScreen(p)
+        Using x As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} click --repeat {2} 1", s.X, s.Y, times))
+            x.WaitForExit()
+        End Using
+        Pump()
+    End Sub
+
+    ''' <summary>Clicks the text of an item of a list.</summary>
+    Sub ClickItem(list As ListBox, index As Integer, Optional times As Integer = 1)
+        Dim r As Drawing.Rectangle = list.GetItemRectangle(index)
+        Click(list, New Drawing.Point(r.X + 30, r.Y + r.Height \ 2), times)
+    End Sub
+
     ''' <summary>Types text into the control that has the focus.</summary>
     Sub Type(text As String)
         Using p As Process = Process.Start("xdotool", "type --delay 30 " & ChrW(34) & text & ChrW(34))
