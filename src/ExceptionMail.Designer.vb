@@ -103,13 +103,11 @@ Partial Class ExceptionMail
         'btRetry
         '
         resources.ApplyResources(Me.btRetry, "btRetry")
-        Me.btRetry.DialogResult = System.Windows.Forms.DialogResult.Retry
         Me.btRetry.Name = "btRetry"
         '
         'btTerminate
         '
         resources.ApplyResources(Me.btTerminate, "btTerminate")
-        Me.btTerminate.DialogResult = System.Windows.Forms.DialogResult.Abort
         Me.btTerminate.Name = "btTerminate"
         '
         'Label6

@@ -149,19 +149,18 @@ Public Class ExceptionMail
 #Region "Events"
 
     Private Sub btTerminate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btTerminate.Click
-        If chkMail.Checked Then
-            ' The buttons carry Retry or Abort as their DialogResult, so a failed send resets it
-            ' to None to keep the dialog open and let the user correct the sender or retry.
-            If Not Me.SendMail Then DialogResult = Windows.Forms.DialogResult.None
-        End If
+        ' A failed send returns with no DialogResult, which keeps the dialog open and lets the user
+        ' correct the sender or retry. The buttons carry no DialogResult of their own, since under
+        ' Mono a button's result closes the dialog before its handler runs.
+        If chkMail.Checked AndAlso Not Me.SendMail Then Return
         File.Delete(scrFileName)
+        DialogResult = Windows.Forms.DialogResult.Abort
     End Sub
 
     Private Sub btRetry_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btRetry.Click
-        If chkMail.Checked Then
-            If Not Me.SendMail Then DialogResult = Windows.Forms.DialogResult.None
-        End If
+        If chkMail.Checked AndAlso Not Me.SendMail Then Return
         File.Delete(scrFileName)
+        DialogResult = Windows.Forms.DialogResult.Retry
     End Sub
 
     Private Sub btMore_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btMore.Click

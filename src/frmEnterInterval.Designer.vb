@@ -72,7 +72,6 @@ Partial Class frmEnterInterval
         '
         'btOK
         '
-        Me.btOK.DialogResult = System.Windows.Forms.DialogResult.OK
         resources.ApplyResources(Me.btOK, "btOK")
         Me.btOK.Name = "btOK"
         '

@@ -63,13 +63,13 @@ Public Class frmEnterInterval
         ' DBNull is tested first since CDbl on it throws; equal start and end values pass.
         If tbDe.Value Is System.DBNull.Value OrElse tbA.Value Is System.DBNull.Value Then
             SyvozaMessage.Show(My.Resources.TxtLaSaisieDesValeursEstObligatoire, My.Resources.TxtErreurDeSaisie, SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
-            ' None keeps the dialog open although btOK carries DialogResult OK.
+            ' None keeps the dialog open; btOK carries no DialogResult of its own.
             Me.DialogResult = Windows.Forms.DialogResult.None
         ElseIf CDbl(tbDe.Value) > CDbl(tbA.Value) Then
             SyvozaMessage.Show(My.Resources.TxtLaValeurDeDepartDoitEtreInferieureOuEgaleALaValeurDeFin, My.Resources.TxtErreurDeSaisie, SyvozaMessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.DialogResult = Windows.Forms.DialogResult.None
         Else
-            ' Closes the dialog on the Enter path, which bypasses btOK.
+            ' Closes the dialog, from btOK as from the Enter path.
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub

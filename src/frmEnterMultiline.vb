@@ -55,7 +55,7 @@ Public Class frmEnterMultiline
     Private Sub ValidateForm()
         If tbName.Text.Length = 0 Then
             Label1.Text = "La saisie est obligatoire"
-            ' None keeps the dialog open although btOK carries DialogResult OK.
+            ' None keeps the dialog open; btOK carries no DialogResult of its own.
             Me.DialogResult = Windows.Forms.DialogResult.None
         Else
             Me.DialogResult = Windows.Forms.DialogResult.OK

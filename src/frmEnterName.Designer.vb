@@ -34,7 +34,6 @@ Partial Class frmEnterName
         '
         'btOK
         '
-        Me.btOK.DialogResult = System.Windows.Forms.DialogResult.OK
         resources.ApplyResources(Me.btOK, "btOK")
         Me.btOK.Name = "btOK"
         '

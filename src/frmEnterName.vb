@@ -54,13 +54,15 @@ Public Class frmEnterName
     End Property
 
     ''' <summary>
-    ''' Enter also lands here through AcceptButton; the button's OK result closes the dialog unless
-    ''' set to None.
+    ''' Enter also lands here through AcceptButton. btOK carries no DialogResult, since under Mono a
+    ''' button's result closes the dialog before this handler runs; the handler sets it instead.
     ''' </summary>
     Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
         If tbName.Text.Trim.Length = 0 Then
             Label1.Text = "La saisie est obligatoire"
             Me.DialogResult = Windows.Forms.DialogResult.None
+        Else
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 

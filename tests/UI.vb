@@ -1,39 +1,51 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Acts on dialogs as a user would while their modal loop runs: each action waits, on a timer of
-''' the UI thread, for an open form that matches, then runs once on it. A form that never comes
+''' Acts on dialogs as a user would while their modal loop runs: each step waits, on a timer of
+''' the UI thread, for an open form that matches, then runs once on it; the loop handles what a
+''' step did before the next one runs. A form that never comes, or stays open after the last step,
 ''' closes every open form after ten seconds, so that a broken dialog fails its test instead of
 ''' hanging it.
 ''' </summary>
 Module UI
-    Sub [When](match As Func(Of Form, Boolean), action As Action(Of Form))
+    Sub [When](match As Func(Of Form, Boolean), ParamArray steps As Action(Of Form)())
         Dim deadline As Date = Now.AddSeconds(10)
-        Dim t As New Timer With {.Interval = 50}
+        Dim done As Integer
+        Dim last As Form = Nothing
+        Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick,
             Sub()
-                Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso match(x))
-                If f Is Nothing AndAlso Now < deadline Then Return
-                t.Stop()
-                t.Dispose()
-                If f IsNot Nothing Then
-                    action(f)
-                Else
-                    For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
-                        open.Close()
-                    Next
+                If done < steps.Length Then
+                    Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso match(x))
+                    If f IsNot Nothing Then
+                        t.Stop()
+                        last = f
+                        steps(done)(f)
+                        done += 1
+                        deadline = Now.AddSeconds(10)
+                        t.Start()
+                        Return
+                    End If
+                ElseIf Not last.Visible Then
+                    t.Dispose()
+                    Return
                 End If
+                If Now < deadline Then Return
+                t.Dispose()
+                For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
+                    open.Close()
+                Next
             End Sub
         t.Start()
     End Sub
 
-    Sub [When](Of T As Form)(action As Action(Of T))
-        [When](Function(f) TypeOf f Is T, Sub(f) action(DirectCast(f, T)))
+    Sub [When](Of T As Form)(ParamArray steps As Action(Of T)())
+        [When](Function(f) TypeOf f Is T, steps.Select(Function(s) New Action(Of Form)(Sub(f) s(DirectCast(f, T)))).ToArray)
     End Sub
 
     ''' <summary>Presses keys (xdotool names, such as Return or F4) on the display, as a user would.</summary>
     Sub Press(keys As String)
-        Using p As Process = Process.Start("xdotool", "key --delay 30 " & keys)
+        Using p As Process = Process.Start("xdotool", OverTopForm() & "key --delay 30 " & keys)
             p.WaitForExit()
         End Using
     End Sub
@@ -55,10 +67,20 @@ Module UI
 
     ''' <summary>Types text into the control that has the focus.</summary>
     Sub Type(text As String)
-        Using p As Process = Process.Start("xdotool", "type --delay 30 " & ChrW(34) & text & ChrW(34))
+        Using p As Process = Process.Start("xdotool", OverTopForm() & "type --delay 30 " & ChrW(34) & text & ChrW(34))
             p.WaitForExit()
         End Using
+        Pump()
     End Sub
+
+    ''' <summary>
+    ''' Keys go to the window under the pointer where no window manager gives the focus, so the
+    ''' pointer first moves over the last form opened.
+    ''' </summary>
+    Private Function OverTopForm() As String
+        Dim f As Form = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Visible)
+        Return String.Format("mousemove {0} {1} ", f.Left + f.Width \ 2, f.Top + 5)
+    End Function
 
     ''' <summary>Lets the forms handle what is waiting for them, for a while.</summary>
     Sub Pump(Optional milliseconds As Integer = 300)
