@@ -124,7 +124,7 @@ Public Class ExceptionMail
                 If chkAttachScreenShot.Checked Then .Attachments.Add(New Attachment(scrFileName))
             End With
 
-            Dim smtp = New SmtpClient With {.Port = 587, .Host = "smtp.gmail.com"}
+            Dim smtp = New SmtpClient With {.Port = 587, .Host = defs.gSmtpHost}
             smtp.EnableSsl = True
             smtp.Credentials = New System.Net.NetworkCredential("support@errorreports.example", "SMTP_PASSWORD_PLACEHOLDER")
             smtp.Send(mail)

@@ -17,7 +17,10 @@ Public NotInheritable Class cScreenCapture
             Using g As Graphics = Graphics.FromImage(bmp)
                 g.CopyFromScreen(bounds.Location, Point.Empty, bounds.Size)
             End Using
-            bmp.Save(fileName, format)
+            ' Through a file stream, so that the path is read as the other file calls read it.
+            Using file As System.IO.FileStream = System.IO.File.Create(fileName)
+                bmp.Save(file, format)
+            End Using
         End Using
     End Sub
 End Class
