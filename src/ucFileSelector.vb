@@ -203,7 +203,7 @@ Public Class ucFileSelector
         ' For Sauver, the checks below only run when askForOverride is True. Otherwise any name
         ' that passed the empty check is accepted.
         If Me.FileSelectionType = TypeRecherche.Sauver AndAlso askForOverride Then
-            If My.Computer.FileSystem.DirectoryExists(Me.FileName) = True Then
+            If My.Computer.FileSystem.FileExists(Me.FileName) = True Then
                 'override
                 If MessageBox.Show("Le fichier de destination pour le champ " & ShortDesc & "existe déjà. Voulez-vous le remplacer ?", "Ecrasement de fichier", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                     Return False

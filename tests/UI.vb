@@ -82,6 +82,17 @@ Module UI
         Return String.Format("mousemove {0} {1} ", f.Left + f.Width \ 2, f.Top + 5)
     End Function
 
+    ''' <summary>Whether a form is the message box of System.Windows.Forms.MessageBox.Show.</summary>
+    Function IsMessageBox(f As Form) As Boolean
+        Return f.GetType.Name = "MessageBoxForm"
+    End Function
+
+    ''' <summary>The caption and text of such a message box, joined by "|".</summary>
+    Function MessageBoxText(f As Form) As String
+        Dim fields = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return f.Text & "|" & String.Join(" ", fields.Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))))
+    End Function
+
     ''' <summary>Lets the forms handle what is waiting for them, for a while.</summary>
     Sub Pump(Optional milliseconds As Integer = 300)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
