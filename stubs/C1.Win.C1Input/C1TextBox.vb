@@ -9,6 +9,7 @@ Public MustInherit Class C1TextBox
     Private mValue As Object = DBNull.Value
     Private mFormatType As FormatTypeEnum
     Private mCustomFormat As String
+    Private showingError As Boolean
 
     Public Event ValueChanged As EventHandler
 
@@ -61,7 +62,13 @@ Public MustInherit Class C1TextBox
         If Text.Trim.Length > 0 Then
             newValue = ParseText(Text.Trim)
             If newValue Is Nothing OrElse Not PostValidation.Accepts(newValue) Then
-                MessageBox.Show(If(PostValidation.ErrorMessage, "Valeur incorrecte: " & Text), Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                ' The focus leaves for the message box, which must not validate the text again.
+                showingError = True
+                Try
+                    MessageBox.Show(If(PostValidation.ErrorMessage, "Valeur incorrecte: " & Text), Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Finally
+                    showingError = False
+                End Try
                 Return False
             End If
         End If
@@ -71,7 +78,7 @@ Public MustInherit Class C1TextBox
 
     Protected Overrides Sub OnValidating(e As CancelEventArgs)
         MyBase.OnValidating(e)
-        If Not ValidateText() Then e.Cancel = True
+        If Not showingError AndAlso Not ValidateText() Then e.Cancel = True
     End Sub
 
     Private Sub ShowValue()
