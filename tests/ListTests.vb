@@ -1,8 +1,10 @@
-Public Class CheckedListTests
-    Private Shared Function Items() As List(Of ListItem)
+Friend Module ListSamples
+    Function Items() As List(Of ListItem)
         Return New List(Of ListItem) From {New ListItem("un", 1), New ListItem("deux", 2), New ListItem("trois", 3)}
     End Function
+End Module
 
+Public Class CheckedListTests
     <Fact>
     Sub OneClickOnAnItemsTextTicksIt()
         Using f As New Form, list As New CheckedListItemBox With {.Dock = DockStyle.Fill}
@@ -38,10 +40,6 @@ Public Class CheckedListTests
 End Class
 
 Public Class ChkListDialogTests
-    Private Shared Function Items() As List(Of ListItem)
-        Return New List(Of ListItem) From {New ListItem("un", 1), New ListItem("deux", 2), New ListItem("trois", 3)}
-    End Function
-
     <Fact>
     Sub TickedItemsComeBackOnceOkIsAllowed()
         Dim enabled As New List(Of Boolean)
@@ -85,10 +83,6 @@ Public Class ChkListDialogTests
 End Class
 
 Public Class ListDialogTests
-    Private Shared Function Items() As List(Of ListItem)
-        Return New List(Of ListItem) From {New ListItem("un", 1), New ListItem("deux", 2), New ListItem("trois", 3)}
-    End Function
-
     <Fact>
     Sub ADigitKeyChoosesAndCloses()
         Dim preselected As Integer
