@@ -1,5 +1,3 @@
-Imports System.Drawing.Imaging
-
 ''' <summary>
 ''' Pictures of the screen
 ''' </summary>
@@ -11,7 +9,7 @@ Public NotInheritable Class cScreenCapture
     ''' <summary>
     ''' Saves a picture of the whole primary screen to a file in the given format
     ''' </summary>
-    Public Shared Sub CaptureScreenToFile(ByVal fileName As String, ByVal format As ImageFormat)
+    Public Shared Sub CaptureScreenToFile(ByVal fileName As String, ByVal format As System.Drawing.Imaging.ImageFormat)
         Dim bounds As Rectangle = Screen.PrimaryScreen.Bounds
         Using bmp As New Bitmap(bounds.Width, bounds.Height)
             Using g As Graphics = Graphics.FromImage(bmp)

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' Helpers shared by the dialogs and controls
 ''' </summary>
@@ -23,7 +21,7 @@ Public NotInheritable Class cTools
     End Function
 
     Public Shared Function IsEmail(ByVal text As String) As Boolean
-        Return Regex.IsMatch(text, "^[^@\s]+@[^@\s]+\.[^@\s]+$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(text, "^[^@\s]+@[^@\s]+\.[^@\s]+$")
     End Function
 
     Public Shared Function GetIcon(ByVal img As Bitmap) As Icon
