@@ -45,17 +45,13 @@ Module UI
 
     ''' <summary>Presses keys (xdotool names, such as Return or F4) on the display, as a user would.</summary>
     Sub Press(keys As String)
-        Using p As Process = Process.Start("xdotool", OverTopForm() & "key --delay 30 " & keys)
-            p.WaitForExit()
-        End Using
+        Xdotool(OverTopForm() & "key --delay 30 " & keys)
     End Sub
 
     ''' <summary>Clicks (twice for a double-click) at a point of a control, with the mouse of the display.</summary>
     Sub Click(c As Control, p As Drawing.Point, Optional times As Integer = 1)
         Dim s As Drawing.Point = c.PointToScreen(p)
-        Using x As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} click --repeat {2} 1", s.X, s.Y, times))
-            x.WaitForExit()
-        End Using
+        Xdotool(String.Format("mousemove {0} {1} click --repeat {2} 1", s.X, s.Y, times))
         Pump()
     End Sub
 
@@ -67,10 +63,14 @@ Module UI
 
     ''' <summary>Types text into the control that has the focus.</summary>
     Sub Type(text As String)
-        Using p As Process = Process.Start("xdotool", OverTopForm() & "type --delay 30 " & ChrW(34) & text & ChrW(34))
+        Xdotool(OverTopForm() & "type --delay 30 " & ChrW(34) & text & ChrW(34))
+        Pump()
+    End Sub
+
+    Private Sub Xdotool(arguments As String)
+        Using p As Process = Process.Start("xdotool", arguments)
             p.WaitForExit()
         End Using
-        Pump()
     End Sub
 
     ''' <summary>
