@@ -21,7 +21,13 @@ Public NotInheritable Class cTools
     End Function
 
     Public Shared Function IsEmail(ByVal text As String) As Boolean
-        Return System.Text.RegularExpressions.Regex.IsMatch(text, "^[^@\s]+@[^@\s]+\.[^@\s]+$")
+        If Not System.Text.RegularExpressions.Regex.IsMatch(text, "^[^@\s]+@[^@\s]+\.[^@\s]+$") Then Return False
+        ' Only what MailAddress takes as this very address, so a stray ";" or "," is refused.
+        Try
+            Return New System.Net.Mail.MailAddress(text).Address = text
+        Catch ex As FormatException
+            Return False
+        End Try
     End Function
 
     Public Shared Function GetIcon(ByVal img As Bitmap) As Icon

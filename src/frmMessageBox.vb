@@ -24,7 +24,7 @@ Public Class frmMessageBox
         Me.Text = caption
         'message en lecture
 
-        Me.Width = lblMessage.Right + 20 'taille à la fin du texte plus marge
+        Me.Width = Math.Max(lblMessage.Right + 20, Me.MinimumSize.Width) 'taille à la fin du texte plus marge
 
         ' Centres the buttons in the bottom panel, e.g. panel 300 wide and buttons 250 wide give
         ' Left = 25.

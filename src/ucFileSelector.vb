@@ -205,7 +205,7 @@ Public Class ucFileSelector
         If Me.FileSelectionType = TypeRecherche.Sauver AndAlso askForOverride Then
             If My.Computer.FileSystem.FileExists(Me.FileName) = True Then
                 'override
-                If MessageBox.Show("Le fichier de destination pour le champ " & ShortDesc & "existe déjà. Voulez-vous le remplacer ?", "Ecrasement de fichier", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+                If MessageBox.Show("Le fichier de destination pour le champ " & ShortDesc & " existe déjà. Voulez-vous le remplacer ?", "Ecrasement de fichier", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                     Return False
                 End If
 

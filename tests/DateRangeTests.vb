@@ -83,6 +83,7 @@ Public Class DateRangeControlTests
     Sub SelectorsTitleAndReadOnlyChangeTheFields()
         Using range As New ucDateRangeBase With {.TitleText = "Période de vente", .TitleBold = True, .IsReadOnly = True}
             range.SetMonthSelector()
+            Assert.True(range.lblAu.Right < range.dtpAu.Left AndAlso range.lblDu.Right < range.dtpDu.Left)
             Assert.Equal(String.Join("|", "De", "Fin de période", cTools.FirstDayOfMonth(Now).ToString("MMM yyyy"), cTools.FirstDayOfMonth(Today).ToString("yyyy-MM-dd")),
                          String.Join("|", range.lblDu.Text, range.lblAu.Text, range.dtpAu.Text, range.EndDate.ToString("yyyy-MM-dd")))
             range.SetDaySelector()

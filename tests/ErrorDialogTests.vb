@@ -74,11 +74,32 @@ Public Class ExceptionMailTests
         Assert.Contains("System.IO.IOException: interne", seen(2))
         Assert.False(File.Exists(screenshot))
         Dim mail As String = File.ReadAllText(Directory.GetFiles(folder).Single).Replace("=" & vbCrLf, "")
+        Assert.Contains("From: poste12@client.example", mail)
         Assert.Contains("To: support@errorreports.example", mail)
         Assert.Contains("Subject: ACME - Plantage - poste12@client.example", mail)
         Assert.Contains("La caisse est bloquee", mail)
         Assert.Contains("Company: ACME. Code: A1", mail)
         Assert.Contains("filename=ExcScreen.png", mail)
+    End Sub
+
+    <Fact>
+    Sub ASenderThatIsNotOneAddressSendsFromSupport()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Using server As Process = StartServer(folder), dialog As New ExceptionMail
+            Try
+                UI.When(Of ExceptionMail)(Sub(f)
+                                              f.chkMail.Checked = True
+                                              f.tbFrom.Text = "caisse03@boulangerie-dupont.example;"
+                                              f.btRetry.PerformClick()
+                                          End Sub)
+                Assert.Equal(DialogResult.Retry, dialog.ShowDialog(New Exception("panne")))
+            Finally
+                server.Kill()
+            End Try
+        End Using
+        Dim mail As String = File.ReadAllText(Directory.GetFiles(folder).Single)
+        Assert.Contains("From: support@errorreports.example", mail)
+        Assert.Contains(" - caisse03@boulangerie-dupont.example;", mail)
     End Sub
 
     <Fact>

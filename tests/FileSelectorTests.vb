@@ -108,6 +108,6 @@ Public Class FileSelectorTests
         Assert.Contains("Vous devez entrer un nom de fichier existant pour le champ Export", messages(1))
         Assert.Contains("Vous devez entrer un nom de répertoire existant pour le champ Export", messages(2))
         Assert.StartsWith("Ecrasement de fichier|", messages(3))
-        Assert.Contains("Voulez-vous le remplacer ?", messages(4))
+        Assert.Contains("pour le champ Export existe déjà. Voulez-vous le remplacer ?", messages(4))
     End Sub
 End Class

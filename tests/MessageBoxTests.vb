@@ -71,4 +71,18 @@ Public Class MessageBoxTests
         Assert.All(icons, Sub(shown) Assert.True(shown))
         Assert.True(sizes(4).Width > sizes(0).Width AndAlso sizes(4).Height > sizes(0).Height)
     End Sub
+
+    <Fact>
+    Sub AShortTextKeepsThreeButtonsInsideTheFrame()
+        For Each buttons In {SyvozaMessageBoxButtons.YesNoCancel, SyvozaMessageBoxButtons.AbortRetryIgnore}
+            Dim seen As String = Nothing
+            UI.When(Of frmMessageBox)(Sub(f)
+                                          Dim inside = {f.bt1, f.bt2, f.bt3}.All(Function(b) f.pnlButton.Left + b.Left >= 0 AndAlso f.pnlButton.Left + b.Right <= f.pnlBas.Width)
+                                          seen = (f.Width >= f.MinimumSize.Width) & " " & inside & " " & (Math.Abs(f.pnlButton.Left * 2 + f.pnlButton.Width - f.pnlBas.Width) <= 1)
+                                          f.bt3.PerformClick()
+                                      End Sub)
+            SyvozaMessage.Show("Erreur", "Copie", buttons, MessageBoxIcon.Error)
+            Assert.Equal("True True True", seen)
+        Next
+    End Sub
 End Class

@@ -33,6 +33,23 @@ Public Class StatusTests
             Assert.False(status.Visible)
         End Using
     End Sub
+
+    <Fact>
+    Sub StatusWindowCentresOnItsOwnerOrOnTheScreen()
+        Using main As New Form With {.StartPosition = FormStartPosition.Manual, .Bounds = New Drawing.Rectangle(60, 80, 760, 520)}
+            main.Show()
+            Dim centre = Function(r As Drawing.Rectangle) New Drawing.Point(r.Left + r.Width \ 2, r.Top + r.Height \ 2)
+            For Each onOwner In {True, False}
+                Using status As New frmStatus With {.Owner = main, .CenterParent = onOwner}
+                    status.Show("Chargement...")
+                    UI.Pump()
+                    Dim expected = centre(If(onOwner, main.Bounds, Screen.PrimaryScreen.WorkingArea))
+                    Assert.InRange(centre(status.Bounds).X - expected.X, -1, 1)
+                    Assert.InRange(centre(status.Bounds).Y - expected.Y, -1, 1)
+                End Using
+            Next
+        End Using
+    End Sub
 End Class
 
 Public Class ToolsBaseTests
