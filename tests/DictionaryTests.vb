@@ -5,6 +5,17 @@ Public Class DictionaryFileTests
         Return name
     End Function
 
+    ''' <summary>The next message list's lines, then whether its Cancel shows; OK closes it.</summary>
+    Private Shared Function ReadMessagesThenOk() As List(Of String)
+        Dim seen As New List(Of String)
+        UI.When(Of frmExtendedMessage)(Sub(f)
+                                           seen.AddRange(f.lstMessages.Items.Cast(Of String))
+                                           seen.Add(f.btCancel.Visible.ToString)
+                                           f.btOK.PerformClick()
+                                       End Sub)
+        Return seen
+    End Function
+
     <Fact>
     Sub KeysOfTheFileGiveTheirValues()
         Dim dict As New cItemDescDict(8, WriteFile(" 75 ; Paris ", "69;Lyon", "13 ;  Marseille"))
@@ -20,12 +31,7 @@ Public Class DictionaryFileTests
     <Fact>
     Sub FaultyLinesAreListedTogetherThenTheFileIsRefused()
         Dim name As String = WriteFile("1;un", "2;deux;trois", " ;vide", "3;trois", "4;""quatre")
-        Dim seen As New List(Of String)
-        UI.When(Of frmExtendedMessage)(Sub(f)
-                                           seen.AddRange(f.lstMessages.Items.Cast(Of String))
-                                           seen.Add(f.btCancel.Visible.ToString)
-                                           f.btOK.PerformClick()
-                                       End Sub)
+        Dim seen As List(Of String) = ReadMessagesThenOk()
         Assert.Throws(Of Exception)(Function() New cItemDescDict(name))
         Assert.Equal(4, seen.Count)
         Assert.Equal("Fatal: Fichier " & name & ": La ligne 2 contient 3 éléments au lieu de 2 attendus", seen(0))
@@ -37,12 +43,7 @@ Public Class DictionaryFileTests
     <Fact>
     Sub ARepeatedKeyIsAWarningThatOkAcceptsAndCancelRefuses()
         Dim name As String = WriteFile("1;un", "1;uno", "1;un", "2;deux")
-        Dim seen As New List(Of String)
-        UI.When(Of frmExtendedMessage)(Sub(f)
-                                           seen.AddRange(f.lstMessages.Items.Cast(Of String))
-                                           seen.Add(f.btCancel.Visible.ToString)
-                                           f.btOK.PerformClick()
-                                       End Sub)
+        Dim seen As List(Of String) = ReadMessagesThenOk()
         Dim dict As New cItemDescDict(name)
         dict.ProcessValue("1")
         Assert.Equal("un", dict.Value)

@@ -45,35 +45,41 @@ Public Class ExceptionMailTests
         Return server
     End Function
 
-    <Fact>
-    Sub TheTypedReportReachesSupportWithItsScreenshot()
+    ''' <summary>Shows the report of ex with the stand-in running; the steps end on Réessayer. Returns the one message sent.</summary>
+    Private Shared Function SendReport(ex As Exception, steps As Action(Of ExceptionMail)) As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
-        Dim seen As New List(Of String)
         Using server As Process = StartServer(folder), dialog As New ExceptionMail
             Try
-                UI.When(Of ExceptionMail)(Sub(f)
-                                              seen.Add(String.Join(" ", File.Exists(screenshot), f.gbMailParam.Visible, f.gbErrorDetail.Visible, f.ClientSize.Height = f.pnlError.Height + 5))
-                                              f.chkMail.Checked = True
-                                              f.btMore.PerformClick()
-                                              seen.Add(String.Join(" ", f.gbMailParam.Visible, f.gbErrorDetail.Visible, f.gbErrorDetail.Top > f.gbMailParam.Bottom, f.lblStatus.Top >= f.gbErrorDetail.Bottom))
-                                              seen.Add(f.textException.Text)
-                                              f.chkAttachScreenShot.Checked = True
-                                              f.tbSubject.Text = "Plantage"
-                                              UI.Click(f.tbMsg, New Drawing.Point(5, 5))
-                                              UI.Type("La caisse est bloquee")
-                                              f.btRetry.PerformClick()
-                                          End Sub)
-                Assert.Equal(DialogResult.Retry, dialog.ShowDialog(New InvalidOperationException("externe", New IOException("interne"))))
+                UI.When(Of ExceptionMail)(steps)
+                Assert.Equal(DialogResult.Retry, dialog.ShowDialog(ex))
             Finally
                 server.Kill()
             End Try
         End Using
+        Return File.ReadAllText(Directory.GetFiles(folder).Single).Replace("=" & vbCrLf, "")
+    End Function
+
+    <Fact>
+    Sub TheTypedReportReachesSupportWithItsScreenshot()
+        Dim seen As New List(Of String)
+        Dim mail As String = SendReport(New InvalidOperationException("externe", New IOException("interne")),
+                                        Sub(f)
+                                            seen.Add(String.Join(" ", File.Exists(screenshot), f.gbMailParam.Visible, f.gbErrorDetail.Visible, f.ClientSize.Height = f.pnlError.Height + 5))
+                                            f.chkMail.Checked = True
+                                            f.btMore.PerformClick()
+                                            seen.Add(String.Join(" ", f.gbMailParam.Visible, f.gbErrorDetail.Visible, f.gbErrorDetail.Top > f.gbMailParam.Bottom, f.lblStatus.Top >= f.gbErrorDetail.Bottom))
+                                            seen.Add(f.textException.Text)
+                                            f.chkAttachScreenShot.Checked = True
+                                            f.tbSubject.Text = "Plantage"
+                                            UI.Click(f.tbMsg, New Drawing.Point(5, 5))
+                                            UI.Type("La caisse est bloquee")
+                                            f.btRetry.PerformClick()
+                                        End Sub)
         Assert.Equal("True False False True", seen(0))
         Assert.Equal("True True True True", seen(1))
         Assert.Matches("^Application: .+\r\nDate: \d\d/\d\d/\d\d \d\d:\d\d\r\nVersion: .+\r\nCompany: ACME. Code: A1\r\nPoste: Caisse 2\r\n\r\nSystem.InvalidOperationException: externe", seen(2))
         Assert.Contains("System.IO.IOException: interne", seen(2))
         Assert.False(File.Exists(screenshot))
-        Dim mail As String = File.ReadAllText(Directory.GetFiles(folder).Single).Replace("=" & vbCrLf, "")
         Assert.Contains("From: poste12@client.example", mail)
         Assert.Contains("To: support@errorreports.example", mail)
         Assert.Contains("Subject: ACME - Plantage - poste12@client.example", mail)
@@ -84,20 +90,11 @@ Public Class ExceptionMailTests
 
     <Fact>
     Sub ASenderThatIsNotOneAddressSendsFromSupport()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
-        Using server As Process = StartServer(folder), dialog As New ExceptionMail
-            Try
-                UI.When(Of ExceptionMail)(Sub(f)
-                                              f.chkMail.Checked = True
-                                              f.tbFrom.Text = "caisse03@boulangerie-dupont.example;"
-                                              f.btRetry.PerformClick()
-                                          End Sub)
-                Assert.Equal(DialogResult.Retry, dialog.ShowDialog(New Exception("panne")))
-            Finally
-                server.Kill()
-            End Try
-        End Using
-        Dim mail As String = File.ReadAllText(Directory.GetFiles(folder).Single)
+        Dim mail As String = SendReport(New Exception("panne"), Sub(f)
+                                                                    f.chkMail.Checked = True
+                                                                    f.tbFrom.Text = "caisse03@boulangerie-dupont.example;"
+                                                                    f.btRetry.PerformClick()
+                                                                End Sub)
         Assert.Contains("From: support@errorreports.example", mail)
         Assert.Contains(" - caisse03@boulangerie-dupont.example;", mail)
     End Sub
