@@ -104,9 +104,8 @@ Public Class ExceptionMail
         ' Forces the label to repaint before the blocking Send call on the UI thread.
         Me.lblStatus.Refresh()
         Me.Cursor = Cursors.WaitCursor
+        Dim mail As MailMessage = New MailMessage()
         Try
-            Dim mail As MailMessage
-            mail = New MailMessage()
             With mail
                 If cTools.IsEmail(tbFrom.Text.Trim) Then
                     .From = New MailAddress(tbFrom.Text.Trim)
@@ -128,7 +127,6 @@ Public Class ExceptionMail
             smtp.EnableSsl = True
             smtp.Credentials = New System.Net.NetworkCredential("support@errorreports.example", "SMTP_PASSWORD_PLACEHOLDER")
             smtp.Send(mail)
-            mail.Dispose()
             Me.lblStatus.Text = "Message envoyé"
             Return True
         Catch SmtpExc As SmtpException
@@ -142,6 +140,11 @@ Public Class ExceptionMail
             Return False
         Finally
             Me.Cursor = Cursors.Default
+            ' Released whether the send worked or not, so a failed send leaves the screenshot
+            ' free for a retry and its deletion. Under Mono, MailMessage.Dispose leaves the
+            ' attachments open, so they are disposed first.
+            mail.Attachments.Dispose()
+            mail.Dispose()
         End Try
 
     End Function

@@ -11,7 +11,7 @@ Public Class cItemDescDict
     ''' <summary>
     ''' Indique que la clef est un entier auquel cas, il est vérifié
     ''' </summary>
-    ''' <remarks></remarks>
+    ''' <remarks>Lu pendant le chargement, donc passé au constructeur.</remarks>
     Public keyIsInteger As Boolean = False
 
     ''' <summary>
@@ -39,11 +39,13 @@ Public Class cItemDescDict
     ''' <param name="fileName">Contenu du fichier:
     ''' clef; valeur
     ''' </param>
+    ''' <param name="keyIsInteger">Les clefs doivent être des entiers</param>
     ''' <remarks></remarks>
-    Public Sub New(ByVal width As Integer, ByVal fileName As String)
+    Public Sub New(ByVal width As Integer, ByVal fileName As String, Optional ByVal keyIsInteger As Boolean = False)
         ' The base is built first, then the file is loaded inside the constructor. Any file or
         ' format error therefore surfaces as an exception from New.
         MyBase.New(width, ItemTypes.tdict)
+        Me.keyIsInteger = keyIsInteger
         Me.Load(fileName)
     End Sub
 

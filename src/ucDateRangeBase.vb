@@ -186,9 +186,9 @@ Public Class ucDateRangeBase
                 'Set the start date
                 Dim j As Integer = Today.DayOfWeek
                 ' DayOfWeek counts Sunday as 0, so on a Wednesday (j = 3) the start is the Sunday
-                ' before and the end is the Sunday after. The range spans eight calendar days.
+                ' before and the end is the Saturday after. The range spans seven calendar days.
                 Me.dtpDu.Value = Today.AddDays(-j)
-                Me.dtpAu.Value = Today.AddDays(7 - j)
+                Me.dtpAu.Value = Today.AddDays(6 - j)
 
                 Return True
             Case "j"c

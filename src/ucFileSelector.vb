@@ -178,9 +178,9 @@ Public Class ucFileSelector
             End If
         End If
 
-        ' For Ouvrir the file must exist even when IsOptional is True, so an empty optional name
-        ' fails here too.
-        If Me.FileSelectionType = TypeRecherche.Ouvrir Then
+        ' For Ouvrir, an optional field left empty passes, as for Repertoire. A non-empty name must
+        ' be an existing file.
+        If Me.FileSelectionType = TypeRecherche.Ouvrir AndAlso (Not IsOptional OrElse Me.FileName.Length <> 0) Then
             'le fichier doit exister
             If My.Computer.FileSystem.FileExists(Me.FileName) = False Then
                 MessageBox.Show("Vous devez entrer un nom de fichier existant pour le champ " & ShortDesc, "Erreur de saisie")

@@ -68,7 +68,7 @@ Public Class DateRangeControlTests
             Next
             Dim weekStart As Date = Today.AddDays(-Today.DayOfWeek)
             Assert.Equal({Today.Year & "-01-01/" & Today.Year & "-12-31", Today.ToString("yyyy-MM-dd") & "/" & Today.ToString("yyyy-MM-dd"),
-                          weekStart.ToString("yyyy-MM-dd") & "/" & weekStart.AddDays(7).ToString("yyyy-MM-dd")}, seen)
+                          weekStart.ToString("yyyy-MM-dd") & "/" & weekStart.AddDays(6).ToString("yyyy-MM-dd")}, seen)
             range.dtpAu.SelectionStart = range.dtpAu.TextLength
             UI.Type("x")
             Assert.EndsWith("x", range.dtpAu.Text)

@@ -30,14 +30,15 @@ Public Class DictionaryFileTests
 
     <Fact>
     Sub FaultyLinesAreListedTogetherThenTheFileIsRefused()
-        Dim name As String = WriteFile("1;un", "2;deux;trois", " ;vide", "3;trois", "4;""quatre")
+        Dim name As String = WriteFile("1;un", "2;deux;trois", " ;vide", "x;lettre", "3;trois", "4;""quatre")
         Dim seen As List(Of String) = ReadMessagesThenOk()
-        Assert.Throws(Of Exception)(Function() New cItemDescDict(name))
-        Assert.Equal(4, seen.Count)
+        Assert.Throws(Of Exception)(Function() New cItemDescDict(0, name, True))
+        Assert.Equal(5, seen.Count)
         Assert.Equal("Fatal: Fichier " & name & ": La ligne 2 contient 3 éléments au lieu de 2 attendus", seen(0))
         Assert.Equal("Fatal: Fichier " & name & ": La ligne 3 contient un élément vide", seen(1))
-        Assert.StartsWith("Fatal: Fichier " & name & ": Erreur de format, ligne 5: ", seen(2))
-        Assert.Equal("False", seen(3))
+        Assert.Equal("Fatal: Fichier " & name & ": La ligne 4 contient un code invalide", seen(2))
+        Assert.StartsWith("Fatal: Fichier " & name & ": Erreur de format, ligne 6: ", seen(3))
+        Assert.Equal("False", seen(4))
     End Sub
 
     <Fact>

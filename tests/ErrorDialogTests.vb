@@ -116,8 +116,15 @@ Public Class ExceptionMailTests
                                           f.tbFrom.Text = " "
                                           f.btTerminate.PerformClick()
                                           f.tbFrom.Text = "Boutique du port"
+                                          f.chkAttachScreenShot.Checked = True
                                           f.btTerminate.PerformClick()
                                           seen.Add(f.Visible & " " & f.lblStatus.Text)
+                                          ' The screenshot stays for a retry, and no stream of the failed send holds it.
+                                          Try
+                                              File.Open(screenshot, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+                                          Catch ex As IOException
+                                              seen.Add(ex.Message)
+                                          End Try
                                           UI.Click(f.lblStatus, New Drawing.Point(5, 5), 2)
                                       End Sub,
                                       Sub(f)

@@ -79,8 +79,12 @@ Public Class FileSelectorTests
                         UI.Pump()
                         Return ok
                     End Function
-        Dim s As New ucFileSelector With {.ShortDesc = "Export", .FileSelectionType = ucFileSelector.TypeRecherche.Ouvrir}
-        Assert.False(check(s, False))
+        Dim s As New ucFileSelector With {.ShortDesc = "Export", .FileSelectionType = ucFileSelector.TypeRecherche.Ouvrir, .IsOptional = True}
+        ' An optional name left empty passes with no message, so the message box that this check
+        ' waits for is the next one, which the check after it shows.
+        Assert.True(check(s, False))
+        s.IsOptional = False
+        Assert.False(s.Check())
         s.FileName = target
         Assert.False(check(s, False))
         s.FileSelectionType = ucFileSelector.TypeRecherche.Repertoire
