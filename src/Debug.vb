@@ -116,25 +116,19 @@ Public NotInheritable Class LogHelper
     ''' </summary>
     Friend Shared Function GetExceptionDetails(ex As Exception) As String
         Dim message As String
-        If ex.[GetType]() Is GetType(NullReferenceException) Then
+        If ex.GetType() Is GetType(NullReferenceException) Then
             message = String.Format("{0}Data: {1}{0}Detail: {2}{0}Message: {3}{0}InnerException: {4}", Environment.NewLine,
-                                    CType(ex, NullReferenceException).Data, String.Empty, CType(ex, NullReferenceException).Message,
-                                    CType(ex, NullReferenceException).InnerException)
-        ElseIf ex.[GetType]() Is GetType(InvalidCastException) Then
+                                    ex.Data, String.Empty, ex.Message, ex.InnerException)
+        ElseIf ex.GetType() Is GetType(InvalidCastException) Then
             message = String.Format("{0}Data: {1}{0}Source: {2}{0}Message: {3}{0}InnerException: {4}", Environment.NewLine,
-                                    CType(ex, InvalidCastException).Data, CType(ex, InvalidCastException).Source,
-                                    CType(ex, InvalidCastException).Message, CType(ex, InvalidCastException).InnerException)
-        ElseIf ex.[GetType]() Is GetType(KeyNotFoundException) Then
+                                    ex.Data, ex.Source, ex.Message, ex.InnerException)
+        ElseIf ex.GetType() Is GetType(KeyNotFoundException) Then
             message = String.Format("{0}Data: {1}{0}Source: {2}{0}Message: {3}{0}InnerException: {4}{0}StackTrace: {5}", Environment.NewLine,
-                                    CType(ex, KeyNotFoundException).Data, CType(ex, KeyNotFoundException).Source,
-                                    CType(ex, KeyNotFoundException).Message, CType(ex,
-                                    KeyNotFoundException).InnerException, CType(ex, KeyNotFoundException).StackTrace)
-        ElseIf ex.[GetType]() Is GetType(ArgumentException) Then
+                                    ex.Data, ex.Source, ex.Message, ex.InnerException, ex.StackTrace)
+        ElseIf ex.GetType() Is GetType(ArgumentException) Then
             ' Placeholder {6} is ParamName, the last argument, even though it is printed second.
             message = String.Format("{0}Data: {1}{0}Param Name: {6}{0}Source: {2}{0}Message: {3}{0}InnerException: {4}{0}StackTrace: {5}", Environment.NewLine,
-                                    CType(ex, ArgumentException).Data, CType(ex, ArgumentException).Source,
-                                    CType(ex, ArgumentException).Message, CType(ex,
-                                    ArgumentException).InnerException, CType(ex, ArgumentException).StackTrace, CType(ex, ArgumentException).ParamName)
+                                    ex.Data, ex.Source, ex.Message, ex.InnerException, ex.StackTrace, CType(ex, ArgumentException).ParamName)
         Else
             message = ex.ToString()
         End If
