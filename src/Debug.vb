@@ -147,16 +147,12 @@ Friend NotInheritable Class ConsoleLogHelper
         Select Case gravity
             Case LogGravity.Success, LogGravity.Info
                 Console.ForegroundColor = ConsoleColor.White
-                Exit Select
             Case LogGravity.Failure, LogGravity.Exception
                 Console.ForegroundColor = ConsoleColor.Red
-                Exit Select
             Case LogGravity.Warning
                 Console.ForegroundColor = ConsoleColor.Yellow
-                Exit Select
             Case LogGravity.Debug
                 Console.ForegroundColor = ConsoleColor.Gray
-                Exit Select
             Case Else
                 Throw New ArgumentOutOfRangeException("gravity")
         End Select
@@ -205,7 +201,7 @@ Public NotInheritable Class FileLogHelper
         End If
 
         'Set the destination path
-        Dim destinationPath As String = destinationDirectory & Convert.ToString("\") & Path.GetFileName(FilePath)
+        Dim destinationPath As String = destinationDirectory & "\" & Path.GetFileName(FilePath)
         'If file already exists at destination
         If File.Exists(destinationPath) Then
             If overwriteExistingFile = True Then
