@@ -112,7 +112,7 @@ Public Class ExceptionMail
                 Else
                     ' Sender text that is not an email address, such as a company name, falls back
                     ' to the support address; the typed text still reaches the subject.
-                    .From = New MailAddress(("support@errorreports.example"))
+                    .From = New MailAddress("support@errorreports.example")
                 End If
 
                 .To.Add("support@errorreports.example")
